@@ -248,7 +248,7 @@ Public Class dbparam
         ThisAddIn.PGpass = TBpassword.Text
         If CMBdsn.SelectedIndex > -1 Then ThisAddIn.PGdsn = CStr(CMBdsn.Items.Item(CMBdsn.SelectedIndex))
         Dim peoplesoft1 As New peoplesoft
-        Dim odbcconn As Odbc.OdbcConnection = peoplesoft1.ps_connection ' open a connection
+        Dim odbcconn As System.Data.Odbc.OdbcConnection = peoplesoft1.ps_connection ' open a connection
         ' A Nothing connection counts as failure, and the reason shown is whatever is in
         ' ThisAddIn.PGerror.
         If Not odbcconn Is Nothing Then

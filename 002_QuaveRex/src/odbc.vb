@@ -5,15 +5,15 @@ Public Class odbc
     Const SQL_SUCCESS As Integer = 0
     Const SQL_FETCH_NEXT As Integer = 1
 
-    Private Declare Function SQLDataSources Lib "ODBC32.DLL" (ByVal henv As Integer, ByVal fDirection As Short, ByVal szDSN As String, ByVal cbDSNMax As Short, ByRef pcbDSN As Short, ByVal szDescription As String, ByVal cbDescriptionMax As Short, ByRef pcbDescription As Short) As Short
-    Private Declare Function SQLAllocEnv Lib "ODBC32.DLL" (ByRef env As Integer) As Short
+    Private Declare Function SQLDataSources Lib "ODBC32.DLL" (ByVal henv As IntPtr, ByVal fDirection As Short, ByVal szDSN As String, ByVal cbDSNMax As Short, ByRef pcbDSN As Short, ByVal szDescription As String, ByVal cbDescriptionMax As Short, ByRef pcbDescription As Short) As Short
+    Private Declare Function SQLAllocEnv Lib "ODBC32.DLL" (ByRef env As IntPtr) As Short
     Shared Sub igor_test()
 
         Dim lRetcode As Short, lNextRetcode As Short
         Dim lSize As Short
         Dim sDriverName As String
         Dim sDSN As String
-        Dim lenv As Integer
+        Dim lenv As IntPtr
 
         If SQLAllocEnv(lenv) <> -1 Then
 
@@ -56,7 +56,7 @@ Public Class odbc
         Dim lSize As Short
         Dim sDriverName As String
         Dim sDSN As String
-        Dim lenv As Integer
+        Dim lenv As IntPtr
         Dim DSNS As List(Of String) = New List(Of String)()
 
         lRetcode = SQLAllocEnv(lenv)

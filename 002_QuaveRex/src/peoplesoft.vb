@@ -38,7 +38,7 @@ Public Class peoplesoft
                 "VA.SETID = VC.SETID AND VA.VENDOR_ID = VC.VENDOR_ID AND VA.ADDRESS_SEQ_NUM = VC.ADDRESS_SEQ_NUM AND  VA.EFF_STATUS = 'A' AND  VA.EFFDT = " & _
                 "(SELECT MAX(EFFDT) FROM PS_VENDOR_ADDR WITH (NOLOCK) WHERE SETID = VA.SETID AND VENDOR_ID = VA.VENDOR_ID AND ADDRESS_SEQ_NUM = VA.ADDRESS_SEQ_NUM AND EFFDT < GETDATE()) " & _
                 "WHERE VC.CONTACT_NAME <> ' ' AND V.SETID = ?"
-            If ThisAddIn.PGcustomerconversations = "True" Then
+            If ThisAddIn.PGvendorconversations = "True" Then
                 sSqlString = "(SELECT MAX(CONVER_DT) FROM PS_VENDOR_CONVER (NOLOCK) WHERE SETID = V.SETID AND VENDOR_ID = V.VENDOR_ID AND CNTCT_SEQ_NUM = VC.CNTCT_SEQ_NUM) AS 'MAXCONVERDT', " & sSqlString
             End If
             If ThisAddIn.PGinactivevendorcontacts <> "True" Then
@@ -277,11 +277,11 @@ Public Class peoplesoft
         Dim i As Integer
         Dim j As Integer
         For i = 0 To n
-            d(i, 0) = i + 1
+            d(i, 0) = i
         Next
 
         For j = 0 To m
-            d(0, j) = j + 1
+            d(0, j) = j
         Next
 
         For i = 1 To n
