@@ -8,11 +8,11 @@ Public Class ThisAddIn
     ''' Startup decrypts the stored password with this key, so the registry value must have been
     ''' encrypted with the same key.
     ''' </summary>
-    Public Const CNSTkey As String = "YOUR_ENCRYPTION_KEY"
+    Public Const CNSTkey As String = "ENCRYPTION_KEY_PLACEHOLDER"
     Public Const CNSTversion As String = "2.0"
     Public Const CNSTpsvendorcontacts As String = "PeoplesoftVendorContacts"
     Public Const CNSTpscustomercontacts As String = "PeoplesoftCustomerContacts"
-    Public Const CNSTregistryhive As String = "SOFTWARE\exisone.com\peoplesoft\outlook\"
+    Public Const CNSTregistryhive As String = "SOFTWARE\dravitra.com\peoplesoft\outlook\"
     Public Const CNSTthisproduct As String = "QuaroTra"
     Public Shared PGdsn As String
     Public Shared trustedapp As Microsoft.Office.Interop.Outlook.Application
@@ -192,6 +192,34 @@ Public Class ThisAddIn
             MessageBox.Show(exc.Message)
         End Try
     End Sub
+    ''' <summary>
+    ''' Adds the "Peoplesoft" popup, tagged sTag so that RemoveMenubar finds it, to the explorer's menu
+    ''' bar. The buttons carry the captions that the click handlers test.
+    ''' </summary>
+    Private Sub AddMenuBar()
+        Try
+            cbMenuBar = Me.Application.ActiveExplorer.CommandBars.ActiveMenuBar
+            cbMenu = cbMenuBar.Controls.Add(Microsoft.Office.Core.MsoControlType.msoControlPopup, System.Type.Missing, System.Type.Missing, System.Type.Missing, True)
+            cbMenu.Caption = "Peoplesoft"
+            cbMenu.Tag = sTag
+            cbMenuItem1 = AddMenuItem("Peoplesoft Settings")
+            AddHandler cbMenuItem1.Click, AddressOf MenuItem1_Click
+            cbMenuItem2 = AddMenuItem("About")
+            AddHandler cbMenuItem2.Click, AddressOf MenuItem2_Click
+            cbMenuItem3 = AddMenuItem("Sync Peoplesoft --> Outlook")
+            AddHandler cbMenuItem3.Click, AddressOf MenuItem3_Click
+            cbMenuItem4 = AddMenuItem("Activate")
+            AddHandler cbMenuItem4.Click, AddressOf MenuItem4_Click
+        Catch exc As Exception
+            MessageBox.Show(exc.Message)
+        End Try
+    End Sub
+    Private Function AddMenuItem(ByVal caption As String) As Microsoft.Office.Core.CommandBarButton
+        Dim button As Microsoft.Office.Core.CommandBarButton = cbMenu.Controls.Add(Microsoft.Office.Core.MsoControlType.msoControlButton, System.Type.Missing, System.Type.Missing, System.Type.Missing, True)
+        button.Style = Microsoft.Office.Core.MsoButtonStyle.msoButtonCaption
+        button.Caption = caption
+        Return button
+    End Function
     Private Sub ShowCommandBars()
 
     End Sub
