@@ -1,0 +1,16 @@
+#!/usr/bin/env bash
+# Installs, from Debian's packages, what building, testing and starting the add-in need here:
+# Mono (runtime, Windows Forms, WCF, ODBC), Xvfb for a display, unixODBC with the SQLite driver
+# for the PeopleSoft stand-in, and xdotool/imagemagick for clicking through and screenshots.
+set -euo pipefail
+packages="mono-complete xvfb xauth xdotool imagemagick unixodbc unixodbc-dev libsqliteodbc sqlite3 gcc"
+missing=""
+for p in $packages; do
+  dpkg-query -W -f='${Status}' "$p" 2>/dev/null | grep -q "install ok installed" || missing="$missing $p"
+done
+if [ -n "$missing" ]; then
+  export DEBIAN_FRONTEND=noninteractive
+  apt-get update -qq
+  apt-get install -y -qq $missing >/dev/null
+fi
+command -v dotnet >/dev/null || { echo "the .NET SDK (dotnet) is needed to build" >&2; exit 1; }
