@@ -1,7 +1,7 @@
 # Sourced by test.sh and start.sh: the environment the add-in runs in here. $STATE is the folder
 # for the PeopleSoft stand-in (built fresh by its setup.sh).
 root=$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)
-export LANG=C.UTF-8 LC_ALL=C.UTF-8 MONO_IOMAP=all
+export LANG=C.UTF-8 LC_ALL=C.UTF-8
 export ODBCSYSINI="$STATE" ODBCINI="$STATE/odbc.ini"
 bash "$root/stubs/peoplesoft/setup.sh" "$STATE"
 # A display: the one given, or a private Xvfb.
