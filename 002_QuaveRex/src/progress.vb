@@ -37,7 +37,7 @@ Public Class progress
     ''' One sync run. The status line is kept encrypted under "_status" and the run's error in
     ''' ThisAddIn.PGerror.
     ''' </summary>
-    Public Sub synchronize()
+    Private Sub synchronize()
         ThisAddIn.PGerror = ""
         Dim peoplesoft1 As New peoplesoft
         Dim con As OdbcConnection = peoplesoft1.ps_connection
