@@ -3,6 +3,8 @@
 root=$(cd "$(dirname "${BASH_SOURCE[0]}")/.." && pwd)
 export LANG=C.UTF-8 LC_ALL=C.UTF-8
 export ODBCSYSINI="$STATE" ODBCINI="$STATE/odbc.ini"
+# Windows' default font, Microsoft Sans Serif, mapped to the metric-compatible Liberation Sans.
+export FONTCONFIG_FILE="$root/scripts/fonts.conf"
 bash "$root/stubs/peoplesoft/setup.sh" "$STATE"
 # A display: the one given, or a private Xvfb.
 if [ -z "${DISPLAY:-}" ]; then

@@ -1,9 +1,9 @@
 #!/usr/bin/env bash
 # Installs, from Debian's packages, what building, testing and starting the add-in need here:
 # Mono (runtime, Windows Forms, WCF, ODBC), Xvfb for a display, unixODBC with the SQLite driver
-# for the PeopleSoft stand-in (and gcc, sqlite3 to build it).
+# for the PeopleSoft stand-in (and gcc, sqlite3 to build it), and Liberation Sans for the forms' font.
 set -euo pipefail
-packages="mono-complete xvfb unixodbc unixodbc-dev libsqliteodbc sqlite3 gcc"
+packages="mono-complete xvfb unixodbc unixodbc-dev libsqliteodbc sqlite3 gcc fonts-liberation"
 missing=""
 for p in $packages; do
   dpkg-query -W -f='${Status}' "$p" 2>/dev/null | grep -q "install ok installed" || missing="$missing $p"
