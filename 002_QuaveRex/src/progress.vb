@@ -67,9 +67,10 @@ Public Class progress
         Dim rows As DataTable = If(vendors, peoplesoft1.get_vendor_contacts(con), peoplesoft1.get_customer_contacts(con))
         If rows Is Nothing Then Return side & ": " & ThisAddIn.PGerror
 
+        Dim items As Outlook.Items = folder.Items
         Dim existing As New Dictionary(Of String, Outlook.ContactItem)
-        For i As Integer = 1 To folder.Items.Count
-            Dim item As Outlook.ContactItem = folder.Items.Item(i)
+        For i As Integer = 1 To items.Count
+            Dim item As Outlook.ContactItem = items.Item(i)
             existing(item.CustomerID) = item
         Next
         Dim added, updated As Integer
@@ -87,7 +88,7 @@ Public Class progress
             If existing.TryGetValue(key, contact) Then
                 before = contact_text(contact)
             Else
-                contact = folder.Items.Add(Outlook.OlItemType.olContactItem)
+                contact = items.Add(Outlook.OlItemType.olContactItem)
                 contact.CustomerID = key
             End If
             If vendors Then
