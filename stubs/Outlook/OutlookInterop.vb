@@ -592,15 +592,6 @@ Namespace Microsoft.Office.Interop.Outlook
             End Set
         End Property
 
-        ''' <summary>"" until the item is first saved; then unique and kept across starts.</summary>
-        Public ReadOnly Property EntryID As String
-            Get
-                SyncLock _store.Gate
-                    Return If(EntryIdValue, "")
-                End SyncLock
-            End Get
-        End Property
-
         ''' <summary>Stores the current values; a new item joins its folder's Items here.</summary>
         Public Sub Save()
             SyncLock _store.Gate
@@ -612,15 +603,6 @@ Namespace Microsoft.Office.Interop.Outlook
                     _folder.Items.List.Add(Me)
                 End If
                 _store.Commit(StoreChangeKind.Items, _folder)
-            End SyncLock
-        End Sub
-
-        ''' <summary>Takes the item out of its folder. An unsaved item is just dropped.</summary>
-        Public Sub Delete()
-            SyncLock _store.Gate
-                If Deleted Then Throw Store.Fail("The item has been moved or deleted.")
-                Deleted = True
-                If _folder.Items.List.Remove(Me) Then _store.Commit(StoreChangeKind.Items, _folder)
             End SyncLock
         End Sub
 
@@ -665,12 +647,6 @@ Namespace Microsoft.Office.Interop.Outlook
 
         Friend Sub New()
         End Sub
-
-        Public ReadOnly Property Count As Integer
-            Get
-                Return 0
-            End Get
-        End Property
 
     End Class
 

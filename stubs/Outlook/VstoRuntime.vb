@@ -37,30 +37,19 @@ Namespace Microsoft.Office.Tools
     Public Class CustomTaskPaneCollection
         Implements IDisposable
 
-        Private ReadOnly _itemProvider As Object
-        Private ReadOnly _hostContext As IServiceProvider
-        Private ReadOnly _primaryCookie As String
-        Private ReadOnly _container As Object
         Private ReadOnly _identifier As String
-        Private _initializing As Boolean
         Private _disposed As Boolean
 
         Public Sub New(itemProvider As Object, hostContext As IServiceProvider, primaryCookie As String, container As Object, identifier As String)
-            _itemProvider = itemProvider
-            _hostContext = hostContext
-            _primaryCookie = primaryCookie
-            _container = container
             _identifier = identifier
         End Sub
 
         Public Sub BeginInit()
             CheckNotDisposed()
-            _initializing = True
         End Sub
 
         Public Sub EndInit()
             CheckNotDisposed()
-            _initializing = False
         End Sub
 
         Public Sub Dispose() Implements IDisposable.Dispose
@@ -180,19 +169,14 @@ Namespace Microsoft.Office.Tools.Outlook
     Public MustInherit Class OutlookAddIn
         Implements Global.Microsoft.VisualStudio.Tools.Office.IOfficeEntryPoint
 
-        Private ReadOnly _primaryCookie As String
-        Private ReadOnly _identifier As String
         Private ReadOnly _dataHost As New Global.Microsoft.Office.Tools.CachedDataHost()
         Private ReadOnly _formRegions As New List(Of IFormRegion)
         Private _hostContext As IServiceProvider
-        Private _initializing As Boolean
 
         Public Event Startup As EventHandler
         Public Event Shutdown As EventHandler
 
         Protected Sub New(primaryCookie As String, identifier As String)
-            _primaryCookie = primaryCookie
-            _identifier = identifier
         End Sub
 
         Private Sub EntryPointInitialize(hostContext As IServiceProvider) Implements Global.Microsoft.VisualStudio.Tools.Office.IOfficeEntryPoint.Initialize
@@ -243,12 +227,11 @@ Namespace Microsoft.Office.Tools.Outlook
             End Get
         End Property
 
+        ''' <summary>An add-in has no data to bind, so there is nothing to hold back.</summary>
         Protected Sub BeginInit()
-            _initializing = True
         End Sub
 
         Protected Sub EndInit()
-            _initializing = False
         End Sub
 
         ''' <summary>What supplies the host's items: the host context.</summary>

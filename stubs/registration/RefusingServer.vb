@@ -58,9 +58,10 @@ Module Program
     ''' RegistrationStub.exe [address]: refuses every call until the process is ended.
     ''' </summary>
     Sub Main(ByVal args As String())
-        Dim server As New RefusingServer(If(args.Length > 0, args(0), RefusingServer.DefaultAddress))
+        Dim address As String = If(args.Length > 0, args(0), RefusingServer.DefaultAddress)
+        Dim server As New RefusingServer(address)
         server.Start()
-        Console.WriteLine("Registration stand-in refusing on " & If(args.Length > 0, args(0), RefusingServer.DefaultAddress))
+        Console.WriteLine("Registration stand-in refusing on " & address)
         Threading.Thread.Sleep(Threading.Timeout.Infinite)
     End Sub
 End Module
