@@ -98,7 +98,7 @@ Public Class registry
         vstrTextToBeEncrypted = StripNullCharacters(vstrTextToBeEncrypted)
 
         'Turn the text to be encrypted into a byte array.
-        bytValue = System.Text.Encoding.ASCII.GetBytes(vstrTextToBeEncrypted.ToCharArray)
+        bytValue = System.Text.Encoding.UTF8.GetBytes(vstrTextToBeEncrypted.ToCharArray)
 
         intLength = Len(vstrEncryptionKey)
 
@@ -214,7 +214,7 @@ Public Class registry
             End Try
 
             'Return the unencrypted information
-            strReturnString = System.Text.Encoding.ASCII.GetString(bytTemp)
+            strReturnString = System.Text.Encoding.UTF8.GetString(bytTemp)
 
             Return StripNullCharacters(strReturnString)
         Catch

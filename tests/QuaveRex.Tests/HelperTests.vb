@@ -18,6 +18,8 @@ Public Class HelperTests
         Assert.Equal("value 1", registry1.read_registry_value(hive, "_plain", ""))
         Assert.NotEqual("value 2", registry1.read_registry_value(hive, "_secret", ""))
         Assert.Equal("value 2", registry1.read_registry_value(hive, "_secret", "", True))
+        Assert.Equal("", registry1.write_registry_valye(hive, "_accented", "Café Müller", True))
+        Assert.Equal("Café Müller", registry1.read_registry_value(hive, "_accented", "", True))
         Assert.Equal("none", registry1.read_registry_value(hive, "_missing", "none"))
 
         Dim reg As New SeltevanRegistration.seltevan_product_registration
