@@ -265,6 +265,8 @@ Public Class peoplesoft
     ''' <returns>Difference between strings in integers</returns>
     Public Function computeld(ByVal s As String, ByVal t As String) As Integer
         '' this is an adaptation from Levenshtein Distance (wikipedia)
+        s = s.Trim
+        t = t.Trim
 
         Dim n As Integer = s.Trim.Length
         Dim m As Integer = t.Trim.Length
