@@ -7,6 +7,7 @@ Public Class odbc
 
     Private Declare Function SQLDataSources Lib "ODBC32.DLL" (ByVal henv As IntPtr, ByVal fDirection As Short, ByVal szDSN As String, ByVal cbDSNMax As Short, ByRef pcbDSN As Short, ByVal szDescription As String, ByVal cbDescriptionMax As Short, ByRef pcbDescription As Short) As Short
     Private Declare Function SQLAllocEnv Lib "ODBC32.DLL" (ByRef env As IntPtr) As Short
+    Private Declare Function SQLFreeEnv Lib "ODBC32.DLL" (ByVal env As IntPtr) As Short
     Shared Sub igor_test()
 
         Dim lRetcode As Short, lNextRetcode As Short
@@ -39,6 +40,7 @@ Public Class odbc
                 End If
 
             Loop
+            SQLFreeEnv(lenv)
 
             Console.WriteLine()
 
@@ -80,6 +82,7 @@ Public Class odbc
                 End If
 
             Loop
+            SQLFreeEnv(lenv)
 
         End If
 
