@@ -25,13 +25,15 @@ Public Class registry
             Try
                 Dim checkregistry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(temppath, True)
                 If checkregistry Is Nothing Then
-                    searchregistry.CreateSubKey(registryfolders(i))
+                    searchregistry.CreateSubKey(registryfolders(i)).Close()
                     searchregistry.Close()
                     searchregistry = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(temppath, True)
                 Else
+                    If Not searchregistry Is Nothing Then searchregistry.Close()
                     searchregistry = checkregistry
                 End If
             Catch ex As Exception
+                Return ex.Message
             End Try
         Next
         Try
@@ -235,7 +237,7 @@ Public Class registry
         strReturnString = vstrStringWithNulls
         While intLocationOfNullCharacter > 0
             'Get the location of any null characters 
-            intLocationOfNullCharacter = InStr(intLocationOfNullCharacter, vstrStringWithNulls, vbNullChar)
+            intLocationOfNullCharacter = InStr(intLocationOfNullCharacter, strReturnString, vbNullChar)
             If intLocationOfNullCharacter > 0 Then
                 'If a null character is found, strip it out the 
                 'string by getting the System.String of characters on the left
