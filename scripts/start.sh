@@ -8,6 +8,6 @@ dotnet build QuaveRex.sln -nologo -v q -clp:ErrorsOnly || exit 1
 STATE="${PEOPLESOFT_STANDIN:-$HOME/.peoplesoft-standin}" source scripts/env.sh
 mono stubs/registration/bin/Debug/net48/RegistrationStub.exe &
 registration_pid=$!
-out=002_QuaveRex/src/bin/Debug/net48
+out=QuaveRex/bin/Debug/net48
 mono "$out/OutlookStub.exe" "$out/QuaveRex.dll"
 kill "$registration_pid" ${xvfb_pid:-} 2>/dev/null

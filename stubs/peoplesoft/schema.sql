@@ -1,5 +1,5 @@
 -- Stand-in for PeopleSoft's SQL Server database (SQLite, built by setup.sh):
--- only the tables and columns that 002_QuaveRex/src/peoplesoft.vb reads.
+-- only the tables and columns that QuaveRex/peoplesoft.vb reads.
 -- Text is TEXT COLLATE NOCASE (SQL Server compares case-insensitively) and
 -- PeopleSoft's blank is a single space ' '. Dates are ISO text in DATE
 -- columns (the ODBC driver returns them as dates), date-times ISO text in

@@ -5,7 +5,7 @@
  * setup.sh builds this file into an ODBC driver (.so) that is linked to the
  * SQLite ODBC driver as a dependency, so every ODBC entry point resolves to
  * the SQLite driver except SQLPrepare and SQLExecDirect, defined here: they
- * rewrite the T-SQL forms used by 002_QuaveRex/src/peoplesoft.vb into SQLite
+ * rewrite the T-SQL forms used by QuaveRex/peoplesoft.vb into SQLite
  * and then call the SQLite driver's own function.
  *
  *   WITH (NOLOCK), (NOLOCK), X(NOLOCK)  -> removed (a blank is left)
