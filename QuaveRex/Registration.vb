@@ -67,9 +67,9 @@ Public Class Registration
 
     Private Sub store_registration(ByVal registration_id As String, ByVal key As String, ByVal expires As String)
         Dim registry1 As New registry
-        registry1.write_registry_valye(ThisAddIn.CNSTregistryhive, "_seltevan1", registration_id, True)
-        registry1.write_registry_valye(ThisAddIn.CNSTregistryhive, "_seltevan2", key, True)
-        registry1.write_registry_valye(ThisAddIn.CNSTregistryhive, "_seltevan3", expires, True)
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_seltevan1", registration_id, True)
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_seltevan2", key, True)
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_seltevan3", expires, True)
         ThisAddIn.PGregistrationid = registration_id
         ThisAddIn.PGexiskey = key
         ThisAddIn.PGexpirationDate = expires

@@ -223,15 +223,15 @@ Public Class dbparam
 
             ' The DSN is written only when a list item is selected. Text typed into the combo box
             ' that matches no item is never saved. The credentials below are saved either way.
-            registry1.write_registry_valye("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_dsn", CStr(CMBdsn.Items.Item(CMBdsn.SelectedIndex)), False)
+            registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_dsn", CStr(CMBdsn.Items.Item(CMBdsn.SelectedIndex)), False)
             ThisAddIn.PGdsn = CStr(CMBdsn.Items.Item(CMBdsn.SelectedIndex))
         End If
 
-        registry1.write_registry_valye("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_user", TBuserid.Text, False)
-        registry1.write_registry_valye("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_additionalparams", TBadditionalparams.Text, False)
+        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_user", TBuserid.Text, False)
+        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_additionalparams", TBadditionalparams.Text, False)
         ' This key argument must stay identical to the one used with DecryptString128Bit in the
         ' constructor, or the stored password will not read back.
-        registry1.write_registry_valye("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_password", registry1.EncryptString128Bit(TBpassword.Text, "ENCRYPTION_KEY_PLACEHOLDER"), False)
+        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_password", registry1.EncryptString128Bit(TBpassword.Text, "ENCRYPTION_KEY_PLACEHOLDER"), False)
 
         ThisAddIn.PGuser = TBuserid.Text
         ThisAddIn.PGadditionalparameters = TBadditionalparams.Text
@@ -276,7 +276,7 @@ Public Class dbparam
             End If
         End If
         Dim registry1 As New registry
-        registry1.write_registry_valye("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_vendorfolder", ThisAddIn.PGvendorfolder, False)
+        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_vendorfolder", ThisAddIn.PGvendorfolder, False)
 
         ' The tree is rebuilt so that a newly created folder appears and is selected.
         Me.populate_tree_view("PeoplesoftVendorContacts", TVvendors, Outlook.OlItemType.olContactItem, ThisAddIn.PGvendorfolder)
@@ -309,7 +309,7 @@ Public Class dbparam
             End If
         End If
         Dim registry1 As New registry
-        registry1.write_registry_valye("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_customerfolder", ThisAddIn.PGcustomerfolder, False)
+        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_customerfolder", ThisAddIn.PGcustomerfolder, False)
 
         Me.populate_tree_view("PeoplesoftCustomerContacts", TVcustomers, Outlook.OlItemType.olContactItem, ThisAddIn.PGcustomerfolder)
         test_account(ThisAddIn.PGcustomerfolder, Outlook.OlItemType.olContactItem)
@@ -331,21 +331,21 @@ Public Class dbparam
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim registry1 As New registry
-        registry1.write_registry_valye("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_time", TBtime.Text.Trim, False)
-        registry1.write_registry_valye("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_showstatuswindow", CBshowstatuswindow.Checked.ToString, False)
+        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_time", TBtime.Text.Trim, False)
+        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_showstatuswindow", CBshowstatuswindow.Checked.ToString, False)
         If RBmanual.Checked = True Then
 
-            registry1.write_registry_valye("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_howtoactivate", "manual", False)
+            registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_howtoactivate", "manual", False)
 
         End If
         If RBauto.Checked = True Then
-            registry1.write_registry_valye("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_howtoactivate", "auto", False)
+            registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_howtoactivate", "auto", False)
 
 
         End If
         If RBstart.Checked = True Then
 
-            registry1.write_registry_valye("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_howtoactivate", "start", False)
+            registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_howtoactivate", "start", False)
 
 
         End If
@@ -362,22 +362,22 @@ Public Class dbparam
 
         ThisAddIn.PGcustomercontactsetid = TBsetid.Text.Trim
         ThisAddIn.PGvendorsetid = TBvendorsetid.Text.Trim
-        registry1.write_registry_valye("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_csetid", TBsetid.Text.Trim, False)
-        registry1.write_registry_valye("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_vsetid", TBvendorsetid.Text.Trim, False)
+        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_csetid", TBsetid.Text.Trim, False)
+        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_vsetid", TBvendorsetid.Text.Trim, False)
         ThisAddIn.PGinactivecustomer = CBinactivecustomers.Checked.ToString
         ThisAddIn.PGinactivevendors = CBinactivevendors.Checked.ToString
-        registry1.write_registry_valye("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_inactivevendors", CBinactivevendors.Checked.ToString, False)
-        registry1.write_registry_valye("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_inactivecustomers", CBinactivecustomers.Checked.ToString, False)
+        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_inactivevendors", CBinactivevendors.Checked.ToString, False)
+        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_inactivecustomers", CBinactivecustomers.Checked.ToString, False)
 
         ThisAddIn.PGinactivevendorcontacts = CBinactivevendorcontacts.Checked.ToString
         ThisAddIn.PGinactivecustomercontacts = CBsynchronizeinactivecustomercontacts.Checked.ToString
-        registry1.write_registry_valye("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_inactivevc", CBinactivevendorcontacts.Checked.ToString, False)
-        registry1.write_registry_valye("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_inactivecc", CBsynchronizeinactivecustomercontacts.Checked.ToString, False)
+        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_inactivevc", CBinactivevendorcontacts.Checked.ToString, False)
+        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_inactivecc", CBsynchronizeinactivecustomercontacts.Checked.ToString, False)
 
         ThisAddIn.PGvendorconversations = CBvendorconversations.Checked.ToString
         ThisAddIn.PGcustomerconversations = CBcustomerconversations.Checked.ToString
-        registry1.write_registry_valye("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_vendorconversations", CBvendorconversations.Checked.ToString, False)
-        registry1.write_registry_valye("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_customerconversations", CBcustomerconversations.Checked.ToString, False)
+        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_vendorconversations", CBvendorconversations.Checked.ToString, False)
+        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_customerconversations", CBcustomerconversations.Checked.ToString, False)
 
         MessageBox.Show("Sync Options Saved")
         ' The mask allows at most five digits, so values run from 0 to 99999. An empty box is not
@@ -386,7 +386,7 @@ Public Class dbparam
             TBsyncback.Text = "365"
         End If
         ThisAddIn.PGsyncbackdays = CInt(TBsyncback.Text)
-        registry1.write_registry_valye("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_syncbackdays", TBsyncback.Text, False)
+        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_syncbackdays", TBsyncback.Text, False)
 
     End Sub
 

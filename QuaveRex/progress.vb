@@ -52,7 +52,7 @@ Public Class progress
         status = "Last sync " & Date.Now.ToString & ": " & status
         show_status(status)
         Dim registry1 As New registry
-        registry1.write_registry_valye(ThisAddIn.CNSTregistryhive, "_status", status, True)
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_status", status, True)
     End Sub
 
     ''' <summary>

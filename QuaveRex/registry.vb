@@ -13,7 +13,7 @@ Public Class registry
     ''' <param name="invalue">value to be written</param>
     ''' <param name="withencryption">flag whether to encrypt file when writing</param>
     ''' <returns>if failed, returns error message</returns>
-    Public Function write_registry_valye(ByVal software As String, ByVal inregkey As String, ByVal invalue As String, Optional ByVal withencryption As Boolean = False) As String
+    Public Function write_registry_value(ByVal software As String, ByVal inregkey As String, ByVal invalue As String, Optional ByVal withencryption As Boolean = False) As String
         Dim registryfolders As String() = Split(software, "\")
         Dim searchregistry As Microsoft.Win32.RegistryKey = Nothing
         Dim temppath As String = ""

@@ -13,9 +13,9 @@ Public Class AddInFixture
 
     Public Sub New()
         Dim registry1 As New registry
-        registry1.write_registry_valye(Hive, "_dsn", "PeopleSoft")
-        registry1.write_registry_valye(Hive, "_password", registry1.EncryptString128Bit("secret", "ENCRYPTION_KEY_PLACEHOLDER"))
-        registry1.write_registry_valye(Hive, "_vsetid", "US001")
+        registry1.write_registry_value(Hive, "_dsn", "PeopleSoft")
+        registry1.write_registry_value(Hive, "_password", registry1.EncryptString128Bit("secret", "ENCRYPTION_KEY_PLACEHOLDER"))
+        registry1.write_registry_value(Hive, "_vsetid", "US001")
         App = New Outlook.Application()
         Dim earlier As Microsoft.Office.Core.CommandBarControl = App.ActiveExplorer.CommandBars.ActiveMenuBar.Controls.Add(Microsoft.Office.Core.MsoControlType.msoControlPopup)
         earlier.Tag = "Peoplesoft Menu"

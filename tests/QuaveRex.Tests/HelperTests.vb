@@ -13,12 +13,12 @@ Public Class HelperTests
     <Fact>
     Public Sub Registry_ReadsBackWhatItWritesPlainOrEncrypted()
         Const hive As String = "SOFTWARE\dravitra.com\peoplesoft\tests\"
-        Assert.Equal("", registry1.write_registry_valye(hive, "_plain", "value 1"))
-        Assert.Equal("", registry1.write_registry_valye(hive, "_secret", "value 2", True))
+        Assert.Equal("", registry1.write_registry_value(hive, "_plain", "value 1"))
+        Assert.Equal("", registry1.write_registry_value(hive, "_secret", "value 2", True))
         Assert.Equal("value 1", registry1.read_registry_value(hive, "_plain", ""))
         Assert.NotEqual("value 2", registry1.read_registry_value(hive, "_secret", ""))
         Assert.Equal("value 2", registry1.read_registry_value(hive, "_secret", "", True))
-        Assert.Equal("", registry1.write_registry_valye(hive, "_accented", "Café Müller", True))
+        Assert.Equal("", registry1.write_registry_value(hive, "_accented", "Café Müller", True))
         Assert.Equal("Café Müller", registry1.read_registry_value(hive, "_accented", "", True))
         Assert.Equal("none", registry1.read_registry_value(hive, "_missing", "none"))
 
