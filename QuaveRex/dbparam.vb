@@ -100,17 +100,17 @@ Public Class dbparam
         InitializeComponent()
         initialize = True
         ' Add any initialization after the InitializeComponent() call.
-        Me.populate_tree_view("PeoplesoftVendorContacts", TVvendors, Outlook.OlItemType.olContactItem, ThisAddIn.PGvendorfolder)
-        Me.populate_tree_view("PeoplesoftCustomerContacts", TVcustomers, Outlook.OlItemType.olContactItem, ThisAddIn.PGcustomerfolder)
+        Me.populate_tree_view(ThisAddIn.CNSTpsvendorcontacts, TVvendors, Outlook.OlItemType.olContactItem, ThisAddIn.PGvendorfolder)
+        Me.populate_tree_view(ThisAddIn.CNSTpscustomercontacts, TVcustomers, Outlook.OlItemType.olContactItem, ThisAddIn.PGcustomerfolder)
         Dim registry1 As New registry
         ' Called after the settings load so the saved DSN can be preselected.
         update_cmb_dsn(ThisAddIn.PGdsn) ' this also populates the entries
-        TBuserid.Text = registry1.read_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_user", "", False)
-        TBpassword.Text = registry1.DecryptString128Bit(registry1.read_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_password", "", False), "ENCRYPTION_KEY_PLACEHOLDER")
-        TBadditionalparams.Text = registry1.read_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_additionalparams", "", False)
+        TBuserid.Text = registry1.read_registry_value(ThisAddIn.CNSTregistryhive, "_user", "", False)
+        TBpassword.Text = registry1.DecryptString128Bit(registry1.read_registry_value(ThisAddIn.CNSTregistryhive, "_password", "", False), ThisAddIn.CNSTkey)
+        TBadditionalparams.Text = registry1.read_registry_value(ThisAddIn.CNSTregistryhive, "_additionalparams", "", False)
 
 
-        LBprocessmessage.Text = registry1.read_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_status", "No Status available", True)
+        LBprocessmessage.Text = registry1.read_registry_value(ThisAddIn.CNSTregistryhive, "_status", "No Status available", True)
         LBexpiration.Text = "Product Expiration Date: " & ThisAddIn.PGexpirationDate
         ' Activated only when the registration id is numeric and above 0. "0", empty or
         ' non-numeric text shows not activated.
@@ -223,15 +223,15 @@ Public Class dbparam
 
             ' The DSN is written only when a list item is selected. Text typed into the combo box
             ' that matches no item is never saved. The credentials below are saved either way.
-            registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_dsn", CStr(CMBdsn.Items.Item(CMBdsn.SelectedIndex)), False)
+            registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_dsn", CStr(CMBdsn.Items.Item(CMBdsn.SelectedIndex)), False)
             ThisAddIn.PGdsn = CStr(CMBdsn.Items.Item(CMBdsn.SelectedIndex))
         End If
 
-        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_user", TBuserid.Text, False)
-        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_additionalparams", TBadditionalparams.Text, False)
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_user", TBuserid.Text, False)
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_additionalparams", TBadditionalparams.Text, False)
         ' This key argument must stay identical to the one used with DecryptString128Bit in the
         ' constructor, or the stored password will not read back.
-        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_password", registry1.EncryptString128Bit(TBpassword.Text, "ENCRYPTION_KEY_PLACEHOLDER"), False)
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_password", registry1.EncryptString128Bit(TBpassword.Text, ThisAddIn.CNSTkey), False)
 
         ThisAddIn.PGuser = TBuserid.Text
         ThisAddIn.PGadditionalparameters = TBadditionalparams.Text
@@ -269,17 +269,17 @@ Public Class dbparam
             If TVvendors.SelectedNode.Level = 0 Then
                 Dim myoutlook1 As New myoutlook
 
-                myoutlook1.create_folder(TVvendors.SelectedNode.Name, "PeoplesoftVendorContacts", Microsoft.Office.Interop.Outlook.OlDefaultFolders.olFolderContacts)
-                ThisAddIn.PGvendorfolder = TVvendors.SelectedNode.Name.Trim & "\" & "PeoplesoftVendorContacts"
+                myoutlook1.create_folder(TVvendors.SelectedNode.Name, ThisAddIn.CNSTpsvendorcontacts, Microsoft.Office.Interop.Outlook.OlDefaultFolders.olFolderContacts)
+                ThisAddIn.PGvendorfolder = TVvendors.SelectedNode.Name.Trim & "\" & ThisAddIn.CNSTpsvendorcontacts
             Else
                 ThisAddIn.PGvendorfolder = TVvendors.SelectedNode.FullPath.Trim
             End If
         End If
         Dim registry1 As New registry
-        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_vendorfolder", ThisAddIn.PGvendorfolder, False)
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_vendorfolder", ThisAddIn.PGvendorfolder, False)
 
         ' The tree is rebuilt so that a newly created folder appears and is selected.
-        Me.populate_tree_view("PeoplesoftVendorContacts", TVvendors, Outlook.OlItemType.olContactItem, ThisAddIn.PGvendorfolder)
+        Me.populate_tree_view(ThisAddIn.CNSTpsvendorcontacts, TVvendors, Outlook.OlItemType.olContactItem, ThisAddIn.PGvendorfolder)
         test_account(ThisAddIn.PGvendorfolder, Outlook.OlItemType.olContactItem)
     End Sub
     ''' <summary>
@@ -302,16 +302,16 @@ Public Class dbparam
             If TVcustomers.SelectedNode.Level = 0 Then
                 Dim myoutlook1 As New myoutlook
 
-                myoutlook1.create_folder(TVcustomers.SelectedNode.Name, "PeoplesoftCustomerContacts", Microsoft.Office.Interop.Outlook.OlDefaultFolders.olFolderContacts)
-                ThisAddIn.PGcustomerfolder = TVcustomers.SelectedNode.Name.Trim & "\" & "PeoplesoftCustomerContacts"
+                myoutlook1.create_folder(TVcustomers.SelectedNode.Name, ThisAddIn.CNSTpscustomercontacts, Microsoft.Office.Interop.Outlook.OlDefaultFolders.olFolderContacts)
+                ThisAddIn.PGcustomerfolder = TVcustomers.SelectedNode.Name.Trim & "\" & ThisAddIn.CNSTpscustomercontacts
             Else
                 ThisAddIn.PGcustomerfolder = TVcustomers.SelectedNode.FullPath.Trim
             End If
         End If
         Dim registry1 As New registry
-        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_customerfolder", ThisAddIn.PGcustomerfolder, False)
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_customerfolder", ThisAddIn.PGcustomerfolder, False)
 
-        Me.populate_tree_view("PeoplesoftCustomerContacts", TVcustomers, Outlook.OlItemType.olContactItem, ThisAddIn.PGcustomerfolder)
+        Me.populate_tree_view(ThisAddIn.CNSTpscustomercontacts, TVcustomers, Outlook.OlItemType.olContactItem, ThisAddIn.PGcustomerfolder)
         test_account(ThisAddIn.PGcustomerfolder, Outlook.OlItemType.olContactItem)
 
     End Sub
@@ -331,27 +331,27 @@ Public Class dbparam
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim registry1 As New registry
-        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_time", TBtime.Text.Trim, False)
-        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_showstatuswindow", CBshowstatuswindow.Checked.ToString, False)
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_time", TBtime.Text.Trim, False)
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_showstatuswindow", CBshowstatuswindow.Checked.ToString, False)
         If RBmanual.Checked = True Then
 
-            registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_howtoactivate", "manual", False)
+            registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_howtoactivate", "manual", False)
 
         End If
         If RBauto.Checked = True Then
-            registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_howtoactivate", "auto", False)
+            registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_howtoactivate", "auto", False)
 
 
         End If
         If RBstart.Checked = True Then
 
-            registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_howtoactivate", "start", False)
+            registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_howtoactivate", "start", False)
 
 
         End If
         ' The mode is read back with a default of "manual". If no radio button is checked, the
         ' previously stored value stays in effect.
-        ThisAddIn.PGhowtoactivate = registry1.read_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_howtoactivate", "manual", False)
+        ThisAddIn.PGhowtoactivate = registry1.read_registry_value(ThisAddIn.CNSTregistryhive, "_howtoactivate", "manual", False)
         ThisAddIn.PGshowstatuswindow = CBshowstatuswindow.Checked.ToString
         ThisAddIn.PGtime = TBtime.Text
         ' activate_sync is called only for auto mode.
@@ -362,22 +362,22 @@ Public Class dbparam
 
         ThisAddIn.PGcustomercontactsetid = TBsetid.Text.Trim
         ThisAddIn.PGvendorsetid = TBvendorsetid.Text.Trim
-        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_csetid", TBsetid.Text.Trim, False)
-        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_vsetid", TBvendorsetid.Text.Trim, False)
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_csetid", TBsetid.Text.Trim, False)
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_vsetid", TBvendorsetid.Text.Trim, False)
         ThisAddIn.PGinactivecustomer = CBinactivecustomers.Checked.ToString
         ThisAddIn.PGinactivevendors = CBinactivevendors.Checked.ToString
-        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_inactivevendors", CBinactivevendors.Checked.ToString, False)
-        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_inactivecustomers", CBinactivecustomers.Checked.ToString, False)
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_inactivevendors", CBinactivevendors.Checked.ToString, False)
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_inactivecustomers", CBinactivecustomers.Checked.ToString, False)
 
         ThisAddIn.PGinactivevendorcontacts = CBinactivevendorcontacts.Checked.ToString
         ThisAddIn.PGinactivecustomercontacts = CBsynchronizeinactivecustomercontacts.Checked.ToString
-        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_inactivevc", CBinactivevendorcontacts.Checked.ToString, False)
-        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_inactivecc", CBsynchronizeinactivecustomercontacts.Checked.ToString, False)
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_inactivevc", CBinactivevendorcontacts.Checked.ToString, False)
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_inactivecc", CBsynchronizeinactivecustomercontacts.Checked.ToString, False)
 
         ThisAddIn.PGvendorconversations = CBvendorconversations.Checked.ToString
         ThisAddIn.PGcustomerconversations = CBcustomerconversations.Checked.ToString
-        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_vendorconversations", CBvendorconversations.Checked.ToString, False)
-        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_customerconversations", CBcustomerconversations.Checked.ToString, False)
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_vendorconversations", CBvendorconversations.Checked.ToString, False)
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_customerconversations", CBcustomerconversations.Checked.ToString, False)
 
         MessageBox.Show("Sync Options Saved")
         ' The mask allows at most five digits, so values run from 0 to 99999. An empty box is not
@@ -386,7 +386,7 @@ Public Class dbparam
             TBsyncback.Text = "365"
         End If
         ThisAddIn.PGsyncbackdays = CInt(TBsyncback.Text)
-        registry1.write_registry_value("SOFTWARE\dravitra.com\peoplesoft\outlook\", "_syncbackdays", TBsyncback.Text, False)
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_syncbackdays", TBsyncback.Text, False)
 
     End Sub
 
