@@ -57,7 +57,7 @@ Partial Class dbparam
         Me.CBinactivevendors = New System.Windows.Forms.CheckBox()
         Me.TBsetid = New System.Windows.Forms.TextBox()
         Me.Label10 = New System.Windows.Forms.Label()
-        Me.Button2 = New System.Windows.Forms.Button()
+        Me.BTsavesyncoptions = New System.Windows.Forms.Button()
         Me.RBmanual = New System.Windows.Forms.RadioButton()
         Me.RBstart = New System.Windows.Forms.RadioButton()
         Me.RBauto = New System.Windows.Forms.RadioButton()
@@ -327,7 +327,7 @@ Partial Class dbparam
         Me.TabPage5.Controls.Add(Me.CBinactivevendors)
         Me.TabPage5.Controls.Add(Me.TBsetid)
         Me.TabPage5.Controls.Add(Me.Label10)
-        Me.TabPage5.Controls.Add(Me.Button2)
+        Me.TabPage5.Controls.Add(Me.BTsavesyncoptions)
         Me.TabPage5.Controls.Add(Me.RBmanual)
         Me.TabPage5.Controls.Add(Me.RBstart)
         Me.TabPage5.Controls.Add(Me.RBauto)
@@ -452,15 +452,15 @@ Partial Class dbparam
         Me.Label10.TabIndex = 45
         Me.Label10.Text = "Customer contact setid:"
         '
-        'Button2
+        'BTsavesyncoptions
         '
-        Me.Button2.BackColor = System.Drawing.SystemColors.Control
-        Me.Button2.Location = New System.Drawing.Point(172, 263)
-        Me.Button2.Name = "Button2"
-        Me.Button2.Size = New System.Drawing.Size(75, 23)
-        Me.Button2.TabIndex = 44
-        Me.Button2.Text = "SAVE"
-        Me.Button2.UseVisualStyleBackColor = False
+        Me.BTsavesyncoptions.BackColor = System.Drawing.SystemColors.Control
+        Me.BTsavesyncoptions.Location = New System.Drawing.Point(172, 263)
+        Me.BTsavesyncoptions.Name = "BTsavesyncoptions"
+        Me.BTsavesyncoptions.Size = New System.Drawing.Size(75, 23)
+        Me.BTsavesyncoptions.TabIndex = 44
+        Me.BTsavesyncoptions.Text = "SAVE"
+        Me.BTsavesyncoptions.UseVisualStyleBackColor = False
         '
         'RBmanual
         '
@@ -804,7 +804,7 @@ Partial Class dbparam
     Friend WithEvents BTsavecustomers As System.Windows.Forms.Button
     Friend WithEvents TVcustomers As System.Windows.Forms.TreeView
     Friend WithEvents TabPage5 As System.Windows.Forms.TabPage
-    Friend WithEvents Button2 As System.Windows.Forms.Button
+    Friend WithEvents BTsavesyncoptions As System.Windows.Forms.Button
     Friend WithEvents RBmanual As System.Windows.Forms.RadioButton
     Friend WithEvents RBstart As System.Windows.Forms.RadioButton
     Friend WithEvents RBauto As System.Windows.Forms.RadioButton

@@ -320,7 +320,7 @@ Public Class dbparam
     ''' Index 1 is the Vendors page and 2 the Customers page, following the order the pages were
     ''' added. Focusing the tree shows its selection highlighted.
     ''' </summary>
-    Private Sub TabPage3_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Selected
+    Private Sub TabControl1_Selected(ByVal sender As Object, ByVal e As System.EventArgs) Handles TabControl1.Selected
         Select Case TabControl1.SelectedIndex
             Case 1
                 TVvendors.Select()
@@ -329,7 +329,7 @@ Public Class dbparam
         End Select
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub BTsavesyncoptions_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles BTsavesyncoptions.Click
         Dim registry1 As New registry
         registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_time", TBtime.Text.Trim, False)
         registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_showstatuswindow", CBshowstatuswindow.Checked.ToString, False)

@@ -38,7 +38,7 @@ Public Class SettingsTests
                 Modal.Find(Of CheckBox)(f, "CBvendorconversations").Checked = True
                 Modal.Find(Of TextBox)(f, "TBvendorsetid").Text = "US001"
                 Modal.Find(Of MaskedTextBox)(f, "TBsyncback").Text = "30"
-                Click(f, 3, "Button2")
+                Click(f, 3, "BTsavesyncoptions")
             End Sub)
         Modal.Run(Sub() addin.Click("Peoplesoft Settings"),
                   Sub(f) reopened = Modal.Find(Of RadioButton)(f, "RBstart").Checked AndAlso Modal.Find(Of CheckBox)(f, "CBvendorconversations").Checked)
