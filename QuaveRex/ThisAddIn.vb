@@ -180,7 +180,7 @@ Public Class ThisAddIn
             Dim cBar As Microsoft.Office.Core.CommandBar
 
             Do
-                cBar = CType(CType(Me.Application.ActiveExplorer, Microsoft.Office.Interop.Outlook.Explorer).CommandBars, Microsoft.Office.Core.CommandBars).ActiveMenuBar
+                cBar = Me.Application.ActiveExplorer.CommandBars.ActiveMenuBar
                 oControl = cBar.FindControl(Microsoft.Office.Core.MsoControlType.msoControlPopup, System.Type.Missing, sTag, True, True)
                 If oControl Is Nothing Then
                     Exit Do
@@ -242,8 +242,7 @@ Public Class ThisAddIn
         ''' Picture.
         ''' </summary>
         Public Shared Function Convert(ByVal Image As System.Drawing.Image) As stdole.IPictureDisp
-            Dim p As stdole.IPictureDisp = System.Windows.Forms.AxHost.GetIPictureFromPicture(Image)
-            Return p
+            Return System.Windows.Forms.AxHost.GetIPictureFromPicture(Image)
         End Function
     End Class
     ''' <summary>
