@@ -7,7 +7,6 @@ Imports Microsoft.Office.Interop
 Public Class myoutlook
     Public Function get_folders(ByVal root_folder As String) As List(Of String)
         Dim theallfolders As List(Of String) = New List(Of String)
-        Dim p As QuaveRex.myoutlook
         Dim myapp As Outlook.Application
         Dim myns As Outlook.NameSpace
         myapp = ThisAddIn.trustedapp
@@ -26,25 +25,24 @@ Public Class myoutlook
     ''' </summary>
     Public Function get_folder(ByVal folder_path As String, ByVal folder_type As Outlook.OlItemType) As String
         Dim allpath() As String = folder_path.Split("\")
-        Dim returnfolder As Outlook.MAPIFolder
+        Dim store As Outlook.MAPIFolder
         If allpath.Count < 1 Then
             Return ""
         End If
         Dim myapp = ThisAddIn.trustedapp
         Dim mynam As Outlook.NameSpace = myapp.Session
-        Dim foldername As String = ""
+        Dim entryid As String = ""
         ' Outlook collections are 1-based.
         For i As Integer = 1 To mynam.Folders.Count
-            returnfolder = mynam.Folders.Item(i)
+            store = mynam.Folders.Item(i)
             If allpath.Count > 1 Then
-                If returnfolder.Name.Trim = allpath(0).Trim Then
-                    For ii As Integer = 1 To returnfolder.Folders.Count
+                If store.Name.Trim = allpath(0).Trim Then
+                    For ii As Integer = 1 To store.Folders.Count
                         Dim subfolder As Outlook.MAPIFolder
-                        subfolder = returnfolder.Folders.Item(ii)
+                        subfolder = store.Folders.Item(ii)
                         If subfolder.DefaultItemType = folder_type Then
                             If subfolder.Name.Trim = allpath(1).Trim Then
-                                foldername = subfolder.EntryID
-                                Return foldername
+                                Return subfolder.EntryID
                             End If
                         End If
 
@@ -52,14 +50,14 @@ Public Class myoutlook
                 End If
             Else
                 ' In this branch the path part is compared without trimming.
-                If returnfolder.Name.Trim = allpath(0) Then
-                    foldername = returnfolder.EntryID
+                If store.Name.Trim = allpath(0) Then
+                    entryid = store.EntryID
                     Exit For
                 End If
             End If
 
         Next
-        Return foldername
+        Return entryid
     End Function
     ''' <summary>
     ''' Adds newfolder under the store named rootfolder. If Add throws, the message is kept and the
@@ -67,14 +65,14 @@ Public Class myoutlook
     ''' </summary>
     Public Sub create_folder(ByVal rootfolder As String, ByVal newfolder As String, ByVal folder_type As Outlook.OlDefaultFolders)
         If String.IsNullOrEmpty(rootfolder.Trim) Then Exit Sub
-        Dim returnfolder As Outlook.MAPIFolder
+        Dim store As Outlook.MAPIFolder
         Dim myapp = ThisAddIn.trustedapp
         Dim mynam As Outlook.NameSpace = myapp.Session
         For i As Integer = 1 To mynam.Folders.Count
-            returnfolder = mynam.Folders.Item(i)
-            If returnfolder.Name.Trim = rootfolder.Trim Then
+            store = mynam.Folders.Item(i)
+            If store.Name.Trim = rootfolder.Trim Then
                 Try
-                    returnfolder.Folders.Add(newfolder.Trim, folder_type)
+                    store.Folders.Add(newfolder.Trim, folder_type)
                 Catch ex As Exception
                     ThisAddIn.PGerror = ex.Message
                     Continue For
@@ -96,8 +94,6 @@ Public Class myoutlook
             If allpath.Count < 1 Then
                 Return False
             End If
-            Dim loopexit As Integer = 0
-            Dim sttus As Boolean = True
             Dim fid As String = get_folder(folder_with_path, folder_type)
             If Not String.IsNullOrEmpty(fid) Then
                 delete_thisfolder(folder_with_path, folder_type)
@@ -130,19 +126,19 @@ Public Class myoutlook
     ''' </summary>
     Public Function rename_thisfolder(ByVal folder_path As String, ByVal folder_type As Outlook.OlItemType, ByVal newfoldername As String) As String
         Dim allpath() As String = folder_path.Split("\")
-        Dim returnfolder As Outlook.MAPIFolder
+        Dim store As Outlook.MAPIFolder
         If allpath.Count < 1 Then
             Return ""
         End If
         Dim myapp = ThisAddIn.trustedapp
         Dim mynam As Outlook.NameSpace = myapp.Session
         For i As Integer = 1 To mynam.Folders.Count
-            returnfolder = mynam.Folders.Item(i)
+            store = mynam.Folders.Item(i)
             If allpath.Count > 1 Then
-                If returnfolder.Name.Trim = allpath(0).Trim Then
-                    For ii As Integer = 1 To returnfolder.Folders.Count
+                If store.Name.Trim = allpath(0).Trim Then
+                    For ii As Integer = 1 To store.Folders.Count
                         Dim subfolder As Outlook.MAPIFolder
-                        subfolder = returnfolder.Folders.Item(ii)
+                        subfolder = store.Folders.Item(ii)
                         If subfolder.Name.Trim = allpath(1).Trim And subfolder.DefaultItemType = folder_type Then
                             subfolder.Name = newfoldername
                             ' This leaves only the inner loop, so a second store with the same
@@ -153,8 +149,8 @@ Public Class myoutlook
                     Next
                 End If
             Else
-                If returnfolder.Name.Trim = allpath(0) Then
-                    Return returnfolder.EntryID
+                If store.Name.Trim = allpath(0) Then
+                    Return store.EntryID
                 End If
             End If
 
@@ -163,23 +159,23 @@ Public Class myoutlook
     End Function
     Public Function delete_thisfolder(ByVal folder_path As String, ByVal folder_type As Outlook.OlItemType) As String
         Dim allpath() As String = folder_path.Split("\")
-        Dim returnfolder As Outlook.MAPIFolder
+        Dim store As Outlook.MAPIFolder
         If allpath.Count < 1 Then
             Return ""
         End If
         Dim myapp = ThisAddIn.trustedapp
         Dim mynam As Outlook.NameSpace = myapp.Session
         For i As Integer = 1 To mynam.Folders.Count
-            returnfolder = mynam.Folders.Item(i)
+            store = mynam.Folders.Item(i)
             If allpath.Count > 1 Then
-                If returnfolder.Name.Trim = allpath(0).Trim Then
-                    For ii As Integer = 1 To returnfolder.Folders.Count
+                If store.Name.Trim = allpath(0).Trim Then
+                    For ii As Integer = 1 To store.Folders.Count
                         Dim subfolder As Outlook.MAPIFolder
-                        subfolder = returnfolder.Folders.Item(ii)
+                        subfolder = store.Folders.Item(ii)
                         If subfolder.Name.Trim = allpath(1).Trim And subfolder.DefaultItemType = folder_type Then
                             Try
                                 ' ii is the 1-based index of the match just read.
-                                returnfolder.Folders.Remove(ii)
+                                store.Folders.Remove(ii)
                             Catch ex As Exception
                                 ThisAddIn.PGerror = ex.Message
                             End Try
@@ -189,8 +185,8 @@ Public Class myoutlook
                     Next
                 End If
             Else
-                If returnfolder.Name.Trim = allpath(0) Then
-                    Return returnfolder.EntryID
+                If store.Name.Trim = allpath(0) Then
+                    Return store.EntryID
                 End If
             End If
 
