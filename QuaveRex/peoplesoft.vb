@@ -268,8 +268,8 @@ Public Class peoplesoft
         s = s.Trim
         t = t.Trim
 
-        Dim n As Integer = s.Trim.Length
-        Dim m As Integer = t.Trim.Length
+        Dim n As Integer = s.Length
+        Dim m As Integer = t.Length
         Dim d(n + 1, m + 1) As Integer
         Dim cost As Short
 
