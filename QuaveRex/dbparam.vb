@@ -160,11 +160,6 @@ Public Class dbparam
         Else
             CBinactivevendorcontacts.Checked = False
         End If
-        If ThisAddIn.PGinactivecustomercontacts = "True" Then
-            CBsynchronizeinactivecustomercontacts.Checked = True
-        Else
-            CBsynchronizeinactivecustomercontacts.Checked = False
-        End If
         If ThisAddIn.PGvendorconversations = "True" Then
             CBvendorconversations.Checked = True
         Else
