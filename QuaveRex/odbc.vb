@@ -10,7 +10,7 @@ Public Class odbc
     Private Declare Function SQLFreeEnv Lib "ODBC32.DLL" (ByVal env As IntPtr) As Short
     Shared Sub igor_test()
 
-        Dim lRetcode As Short, lNextRetcode As Short
+        Dim lRetcode As Short, lDriverNameSize As Short
         Dim lSize As Short
         Dim sDriverName As String
         Dim sDSN As String
@@ -24,11 +24,11 @@ Public Class odbc
 
                 sDSN = Space$(1024)
                 sDriverName = Space$(1024)
-                ' The 1024 limits match the Space$(1024) buffers. lSize and lNextRetcode receive
+                ' The 1024 limits match the Space$(1024) buffers. lSize and lDriverNameSize receive
                 ' the lengths of the name and the description.
-                lRetcode = SQLDataSources(lenv, SQL_FETCH_NEXT, sDSN, 1024, lSize, sDriverName, 1024, lNextRetcode)
+                lRetcode = SQLDataSources(lenv, SQL_FETCH_NEXT, sDSN, 1024, lSize, sDriverName, 1024, lDriverNameSize)
                 sDSN = Microsoft.VisualBasic.Left$(sDSN, lSize)
-                sDriverName = Microsoft.VisualBasic.Left$(sDriverName, lNextRetcode)
+                sDriverName = Microsoft.VisualBasic.Left$(sDriverName, lDriverNameSize)
 
                 If sDSN <> Space$(lSize) Then
                     ' Only sources whose driver description starts with "Pervasive" are printed.
@@ -53,8 +53,7 @@ Public Class odbc
     ''' allocated.
     ''' </summary>
     Shared Function GetUserSystemDSN() As List(Of String)
-        Dim lRetcode As Short, lNextRetcode As Short
-        Dim lcntr As Short
+        Dim lRetcode As Short, lDriverNameSize As Short
         Dim lSize As Short
         Dim sDriverName As String
         Dim sDSN As String
@@ -68,12 +67,11 @@ Public Class odbc
 
             Do While lRetcode = SQL_SUCCESS
 
-                lcntr = lcntr + 1
                 sDSN = Space$(1024)
                 sDriverName = Space$(1024)
-                lRetcode = SQLDataSources(lenv, SQL_FETCH_NEXT, sDSN, 1024, lSize, sDriverName, 1024, lNextRetcode)
+                lRetcode = SQLDataSources(lenv, SQL_FETCH_NEXT, sDSN, 1024, lSize, sDriverName, 1024, lDriverNameSize)
                 sDSN = Microsoft.VisualBasic.Left$(sDSN, lSize)
-                sDriverName = Microsoft.VisualBasic.Left$(sDriverName, lNextRetcode)
+                sDriverName = Microsoft.VisualBasic.Left$(sDriverName, lDriverNameSize)
 
                 If sDSN <> Space$(lSize) Then
                     ' A name already in the list, compared after trimming, is not added again.
