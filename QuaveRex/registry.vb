@@ -57,18 +57,18 @@ Public Class registry
     ''' <param name="withdecryption">flag whether is it encrypted</param>
     ''' <returns>value that has been read</returns>
     Public Function read_registry_value(ByVal software As String, ByVal inregkey As String, ByVal none_val As String, Optional ByVal withdecryption As Boolean = False) As String
-        Dim regkey As String
+        Dim regvalue As String
         Dim searchregistry As Microsoft.Win32.RegistryKey = Microsoft.Win32.Registry.CurrentUser.OpenSubKey(software, False)
         Try
-            regkey = CStr(searchregistry.GetValue(inregkey, none_val))
+            regvalue = CStr(searchregistry.GetValue(inregkey, none_val))
             If withdecryption = True Then
-                regkey = DecryptString128Bit(regkey, "ENCRYPTION_KEY_PLACEHOLDER")
+                regvalue = DecryptString128Bit(regvalue, "ENCRYPTION_KEY_PLACEHOLDER")
             End If
             searchregistry.Close()
         Catch ex As Exception
             Return none_val
         End Try
-        Return regkey
+        Return regvalue
     End Function
 
     ''' <summary>
