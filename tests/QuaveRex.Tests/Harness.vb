@@ -7,15 +7,14 @@ Imports Xunit
 ''' settings that an earlier session saved and leaving that session's "Peoplesoft" popup behind.
 ''' </summary>
 Public Class AddInFixture
-    Public Const Hive As String = ThisAddIn.CNSTregistryhive
     Public ReadOnly App As Outlook.Application
     Public ReadOnly SettingsAtStart As String
 
     Public Sub New()
         Dim registry1 As New registry
-        registry1.write_registry_value(Hive, "_dsn", "PeopleSoft")
-        registry1.write_registry_value(Hive, "_password", registry1.EncryptString128Bit("secret", ThisAddIn.CNSTkey))
-        registry1.write_registry_value(Hive, "_vsetid", "US001")
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_dsn", "PeopleSoft")
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_password", registry1.EncryptString128Bit("secret", ThisAddIn.CNSTkey))
+        registry1.write_registry_value(ThisAddIn.CNSTregistryhive, "_vsetid", "US001")
         App = New Outlook.Application()
         Dim earlier As Microsoft.Office.Core.CommandBarControl = App.ActiveExplorer.CommandBars.ActiveMenuBar.Controls.Add(Microsoft.Office.Core.MsoControlType.msoControlPopup)
         earlier.Tag = "Peoplesoft Menu"
